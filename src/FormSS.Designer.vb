@@ -1109,6 +1109,7 @@ Partial Class FormSS
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MinimumSize = New System.Drawing.Size(780, 400)
         Me.Name = "FormSS"
+        Me.ShowInTaskbar = False
         Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Show
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "印刷プレビュー"

@@ -28,6 +28,7 @@ Partial Public Class FormSS
 
         'InitializeComponent() 呼び出しの後で初期化を追加します。
         AddHandler _PB.OzSelectedRectangleChanged, AddressOf _PB_OzSelectedRectangleChanged
+        AddHandler _PB.OzScaleChanged, AddressOf _PB_OzScaleChanged
     End Sub
 
     '-フォームのロード
@@ -72,6 +73,7 @@ Partial Public Class FormSS
     Private Sub Me_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Try
             Call _ReadIni()
+            Call _FileCheck()
             ' Applied after _ReadIni, so a stored aspect ratio does not take effect.
             _PB.OzAspectRatio = 0
         Catch ex As Exception
@@ -153,6 +155,7 @@ Partial Public Class FormSS
             _FBDlg.SelectedPath = _SaveDir
             _FBDlg.ShowDialog()
             _SaveDir = _FBDlg.SelectedPath
+            _TB_SavFile.Tag = _SaveDir
             Call _FileCheck()
         Catch ex As Exception
             Call _LogOut(ex)
@@ -254,8 +257,8 @@ Partial Public Class FormSS
     Private Sub _RB_Paper_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles _RB_V.CheckedChanged, _RB_H.CheckedChanged
         Try
             ' Both buttons raise CheckedChanged on a switch. Only the newly checked one reapplies
-            ' the settings, and nothing runs while _PrtInz holds _NRq.
-            If _NRq OrElse Not DirectCast(sender, RadioButton).Checked Then
+            ' the settings, and nothing runs while _PrtInz holds _NRq or before Load ends.
+            If _NRq OrElse Not _Inzd OrElse Not DirectCast(sender, RadioButton).Checked Then
             Else
                 Call _PrtInz()
             End If
@@ -528,7 +531,7 @@ Partial Public Class FormSS
     'CMSクリッピング継続
     Private Sub _MI_ClipCont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _MI_ClipCont.Click
         Try
-            _ClipCont = _ChkB_ClipCont.Checked
+            _ChkB_ClipCont.Checked = Not _ClipCont
         Catch ex As Exception
             Call _LogOut(ex)
         End Try
@@ -547,6 +550,22 @@ Partial Public Class FormSS
     Private Sub _MI_End_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _MI_End.Click
         Try
             Me.Close()
+        Catch ex As Exception
+            Call _LogOut(ex)
+        End Try
+    End Sub
+
+    'PB選択枠チェンジイベント
+    Private Sub _PB_OzSelectedRectangleChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            ' Save, copy and print take the framed pixels while a frame is drawn. A cleared frame
+            ' leaves the last one in _ClipRect, which 選択枠継続 restores.
+            If _PB.OzSelectedRectangle.Width = 0 OrElse _PB.OzSelectedRectangle.Height = 0 Then
+                _IsClip = False
+            Else
+                _ClipRect = _PB.OzSelectedRectangle
+                _IsClip = True
+            End If
         Catch ex As Exception
             Call _LogOut(ex)
         End Try
@@ -676,6 +695,59 @@ Partial Public Class FormSS
     '========================================= 関数 ========================================
 
     '******************************************************************************
+    '◇[名前]     _GetScreen()
+    '◇[機能]     画面の取得（アクティブウインドウ・全ディスプレイ・カーソルのあるディスプレイ）
+    '◇[入力]     なし
+    '◇[返値]     _SrcBMP, _ActRect
+    '******************************************************************************
+    Private Sub _GetScreen()
+        Dim hWnd As IntPtr
+        Dim hSrcDC As IntPtr
+        Dim hDstDC As IntPtr
+        Dim R As RECT
+        Dim bmp As Bitmap
+        Dim g As Graphics
+        Try
+            hWnd = IntPtr.Zero
+            If _SrcAct Then
+                hWnd = GetForegroundWindow()
+                GetWindowRect(hWnd, R)
+                _ActRect = New Rectangle(R.left, R.top, R.right - R.left, R.bottom - R.top)
+            ElseIf _SrcAll Then
+                _ActRect = SystemInformation.VirtualScreen
+            ElseIf _IsMultDisp Then
+                _ActRect = _DispRectList(_CurDispPos)
+            Else
+                _ActRect = Screen.PrimaryScreen.Bounds
+            End If
+            bmp = New Bitmap(_ActRect.Width, _ActRect.Height)
+            g = Graphics.FromImage(bmp)
+            Try
+                ' The window DC starts at the window's corner, the screen DC at the screen's.
+                If _SrcAct Then
+                    hSrcDC = GetWindowDC(hWnd)
+                    hDstDC = g.GetHdc()
+                    BitBlt(hDstDC, 0, 0, _ActRect.Width, _ActRect.Height, hSrcDC, 0, 0, SRCCOPY Or CAPTUREBLT)
+                Else
+                    hSrcDC = GetDC(IntPtr.Zero)
+                    hDstDC = g.GetHdc()
+                    BitBlt(hDstDC, 0, 0, _ActRect.Width, _ActRect.Height, hSrcDC, _ActRect.X, _ActRect.Y, SRCCOPY Or CAPTUREBLT)
+                End If
+                g.ReleaseHdc(hDstDC)
+                ReleaseDC(hWnd, hSrcDC)
+                'マウスポインタを描く
+                g.DrawImage(_CurBMP, Cursor.Position.X - _ActRect.X, Cursor.Position.Y - _ActRect.Y)
+            Finally
+                If Not (g Is Nothing) Then g.Dispose()
+            End Try
+            _SrcBMP = bmp
+            _PB.OzSrcBitmap = _SrcBMP
+        Catch ex As Exception
+            Call _LogOut(ex)
+        End Try
+    End Sub
+
+    '******************************************************************************
     '◇[名前]     _FileCheck()
     '◇[機能]     保存ﾌｧｲﾙ名桁数拡張チェック
     '◇[入力]     なし
@@ -696,7 +768,7 @@ Partial Public Class FormSS
             '----ﾌｧｲﾙ名取得
             s1 = _TB_SavFile.Tag.ToString & "\" & _TB_SavFile.Text
             s1 = _SaveDir & "\" & _TB_SavFile.Text & "*." & _OutType
-            s1 = s1 & Dir(s1)
+            s1 = Dir(s1)
             Do Until s1 = ""
                 ' Every non-digit is removed, so digits in the stem join the number. With stem
                 ' "Scrn2", the file "Scrn2005.jpg" reads as 2005. A digit run beyond Integer range
@@ -711,8 +783,8 @@ Partial Public Class FormSS
             _LastNum += 1
             ' The start number is only ever raised here, never lowered. Raising it fires
             ' ValueChanged, which runs this scan again. The second pass finds the same value and
-            ' stops.
-            If _UD_Start.Value < _LastNum Then _UD_Start.Value = _LastNum
+            ' stops. A higher start number is the next number.
+            If _UD_Start.Value < _LastNum Then _UD_Start.Value = _LastNum Else _LastNum = CInt(_UD_Start.Value)
         Catch ex As Exception
             Call _LogOut(ex)
         End Try
@@ -921,7 +993,6 @@ Partial Public Class FormSS
         Dim inR, OutR As Rectangle
         Try
             With e.Graphics
-                Try
                     '補間方法として高品質双三次補間を指定する 
                     .InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
                     ' This unit must match the millimetre sizes from GetDeviceCaps, because OutR
@@ -965,9 +1036,7 @@ Partial Public Class FormSS
                         OutR = New Rectangle(5, 5, oX, oY)
                         .DrawImage(_SrcBMP, OutR, New Rectangle(0, 0, iX, iY), System.Drawing.GraphicsUnit.Pixel)
                     End If
-                Finally
-                    If Not (e.Graphics Is Nothing) Then e.Graphics.Dispose()
-                End Try
+                    ' e.Graphics belongs to the print controller, which disposes it after the page.
             End With
         Catch ex As Exception
             Call _LogOut(ex)

@@ -94,9 +94,9 @@ Module Module1
                 _DispNum = _DspAry.Length
                 For Each _Scr In _DspAry
                     _DispRectList.Add(_Scr.Bounds)
-                    ' This centres the form relative to each screen's own top-left corner, without
-                    ' adding Bounds.X. For example, (1920 - 400) / 2 = 760.
-                    _FmLoc.Add(New Point(CInt((_Scr.Bounds.Width - _FormSS.Width) / 2), CInt((_Scr.Bounds.Height - _FormSS.Height) / 2)))
+                    ' This centres the form on each screen. For example, a second 1920 wide screen
+                    ' with a 400 wide form gives 1920 + (1920 - 400) / 2 = 2680.
+                    _FmLoc.Add(New Point(_Scr.Bounds.X + CInt((_Scr.Bounds.Width - _FormSS.Width) / 2), _Scr.Bounds.Y + CInt((_Scr.Bounds.Height - _FormSS.Height) / 2)))
                 Next
                 _FormSS._RB_All.Enabled = _IsMultDisp
             End If
@@ -151,8 +151,8 @@ Module Module1
                 _Stw.WriteLine("Line Color=" & _FormSS._B_LCol.BackColor.ToArgb.ToString)
                 _Stw.WriteLine("Handle Color=" & _FormSS._B_HCol.BackColor.ToArgb.ToString)
                 _Stw.WriteLine("Output Quality=" & _OutQty.ToString)
-                ' Any mode other than DragMode is saved as PointMode.
-                If _SelMode = OzPB._EnumSelMode.DragMode Then
+                ' The Drag button's SelRect is saved as DragMode, any other mode as PointMode.
+                If _SelMode = OzPB._EnumSelMode.SelRect Then
                     _Stw.WriteLine("Select Mode=DragMode")
                 Else
                     _Stw.WriteLine("Select Mode=PointMode")
@@ -163,6 +163,91 @@ Module Module1
             ' Errors while saving settings go only to debug output, not to Err.log.
             Debug.WriteLine(ex.ToString)
         End Try
+    End Sub
+    Public Sub _ReadIni()
+        Dim _Line, _Key, _Val As String
+        Dim _V() As String
+        Dim _I As Integer
+        Try
+            ' With no file the designer's defaults stand. Their jpg button is checked before any
+            ' handler reacts, so _OutType is set here.
+            _OutType = "jpg"
+            If Not IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\TalveVex.txt") Then Exit Sub
+            Using _Str As New IO.StreamReader(System.Windows.Forms.Application.StartupPath & "\TalveVex.txt", System.Text.Encoding.GetEncoding(932))
+                Do Until _Str.EndOfStream
+                    _Line = _Str.ReadLine
+                    _I = _Line.IndexOf("=")
+                    If _I < 0 Then Continue Do
+                    _Key = _Line.Substring(0, _I)
+                    _Val = _Line.Substring(_I + 1)
+                    _V = _Val.Split(","c)
+                    ' Controls are set so that their own handlers set the module fields.
+                    With _FormSS
+                        Select Case _Key
+                            Case "Bounds" : .Bounds = New Rectangle(CInt(_V(0)), CInt(_V(1)), CInt(_V(2)), CInt(_V(3)))
+                            Case "Clip Rectangle" : _ClipRect = New Rectangle(CInt(_V(0)), CInt(_V(1)), CInt(_V(2)), CInt(_V(3)))
+                            Case "Clip Line Width" : ._UD_Width.Value = CInt(_Val)
+                            Case "Locations"
+                                ' Kept only while the number of displays is the same.
+                                _V = _Val.Split(":"c)
+                                If _IsMultDisp AndAlso _V.Length = _FmLoc.Count Then
+                                    For _I = 0 To _V.Length - 1
+                                        _FmLoc(_I) = New Point(CInt(_V(_I).Split(","c)(0)), CInt(_V(_I).Split(","c)(1)))
+                                    Next
+                                End If
+                            Case "Continue Clipping" : ._ChkB_ClipCont.Checked = CBool(_Val)
+                            Case "Auto Print" : ._ChkB_AutoPrt.Checked = CBool(_Val)
+                            Case "Auto Copy" : ._ChkB_AutoCopy.Checked = CBool(_Val)
+                            Case "Auto Save" : ._ChkB_AutoSave.Checked = CBool(_Val)
+                            ' The tray menu may turn all three sources off, so the fields are set too.
+                            Case "FullScreen"
+                                _SrcFull = CBool(_Val)
+                                If _SrcFull Then ._RB_Full.Checked = True
+                            Case "All Screen"
+                                _SrcAll = CBool(_Val)
+                                If _SrcAll Then ._RB_All.Checked = True
+                            Case "Active Window"
+                                _SrcAct = CBool(_Val)
+                                If _SrcAct Then ._RB_Act.Checked = True
+                            Case "Output Type"
+                                _OutType = _Val
+                                Select Case _Val
+                                    Case "png" : ._RB_PNG.Checked = True
+                                    Case "bmp" : ._RB_BMP.Checked = True
+                                    Case Else : ._RB_JPG.Checked = True
+                                End Select
+                            Case "Printer" : Call _SetIndex(._CbBx_Prtr, CInt(_Val))
+                            Case "Paper" : Call _SetIndex(._CbBx_Paper, CInt(_Val))
+                            Case "Tray" : Call _SetIndex(._CbBx_Tray, CInt(_Val))
+                            Case "Sheets" : ._UD_Sheets.Value = CInt(_Val)
+                            Case "Holizontal"
+                                If CBool(_Val) Then ._RB_H.Checked = True Else ._RB_V.Checked = True
+                            Case "Start No." : ._UD_Start.Value = CInt(_Val)
+                            Case "Length" : ._UD_Len.Value = CInt(_Val)
+                            Case "Save Folder"
+                                _SaveDir = _Val
+                                ._TB_SavFile.Tag = _Val
+                            Case "Save Name" : ._TB_SavFile.Text = _Val
+                            Case "Line Color"
+                                ._B_LCol.BackColor = Color.FromArgb(CInt(_Val))
+                                ._PB.OzSelectedRectangleColor = ._B_LCol.BackColor
+                            Case "Handle Color"
+                                ._B_HCol.BackColor = Color.FromArgb(CInt(_Val))
+                                ._PB.OzGripHandleColor = ._B_HCol.BackColor
+                            Case "Output Quality" : ._UD_Qty.Value = CInt(_Val)
+                            Case "Select Mode"
+                                If _Val = "DragMode" Then ._RB_Drag.Checked = True Else ._RB_Point.Checked = True
+                        End Select
+                    End With
+                Loop
+            End Using
+        Catch ex As Exception
+            Call _LogOut(ex)
+        End Try
+    End Sub
+    '// A stored list index is used only while it is within the list.
+    Private Sub _SetIndex(ByVal _Cb As ComboBox, ByVal _Idx As Integer)
+        If _Idx >= 0 AndAlso _Idx < _Cb.Items.Count Then _Cb.SelectedIndex = _Idx
     End Sub
     Public Sub _LogOut(ByVal _OutEx As Exception)
         Try
