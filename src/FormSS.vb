@@ -386,8 +386,7 @@ Partial Public Class FormSS
     '用紙名変更
     Private Sub _CbBx_Paper_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _CbBx_Paper.SelectedIndexChanged, _CbBx_Tray.SelectedIndexChanged
         Try
-            ' Skipped while _PrtInz runs. Its own _SetPpr call changes the paper index and would
-            ' otherwise recurse.
+            ' Skipped while _PrtInz runs, so that the settings it applies do not recurse.
             If _NRq Then
             Else
                 Call _PrtInz()
@@ -811,7 +810,7 @@ Partial Public Class FormSS
             Else
                 Exit Sub
             End If
-            PathName = _SaveDir & "\" & _TB_SavFile.Text
+            PathName = _SaveDir & IO.Path.DirectorySeparatorChar & _TB_SavFile.Text
             ' Pads the number to _UD_Len digits. For example, length 3 with _LastNum 7 gives
             ' "Scrn007.jpg". Beyond 5 digits the number is written unpadded.
             Select Case _UD_Len.Value
@@ -957,7 +956,7 @@ Partial Public Class FormSS
     'プリンタの初期化
     Private Sub _PrtInz()
         Try
-            ' _SetPpr and the settings below change combo selections, which raise
+            ' The settings below may change combo selections, which raise
             ' SelectedIndexChanged and would call _PrtInz again. _NRq makes those handlers skip
             ' until the Finally clears it.
             _NRq = True
@@ -967,7 +966,6 @@ Partial Public Class FormSS
             _PD.Dispose()
             _PD = New System.Drawing.Printing.PrintDocument
             _PD.DocumentName = "ﾊｰﾄﾞｺﾋﾟｰ"
-            Call _SetPpr("A4")
             ' _RB_V is portrait and _RB_H is landscape.
             If _RB_V.Checked = True Then
                 _PD.DefaultPageSettings.Landscape = False
@@ -1024,7 +1022,9 @@ Partial Public Class FormSS
                             oX = CInt(Int(iX * oY / iY))
                         End If
                         OutR = New Rectangle(5, 5, oX, oY)
-                        .DrawImage(_SrcBMP, OutR, inR, System.Drawing.GraphicsUnit.Pixel)
+                        ' The framed part is cut out first: under Mono a source rectangle makes the
+                        ' page unit be ignored, and the picture comes out in points.
+                        .DrawImage(_SrcBMP.Clone(inR, _SrcBMP.PixelFormat), OutR)
                     Else
                         iX = _SrcBMP.Width
                         iY = _SrcBMP.Height
@@ -1034,7 +1034,7 @@ Partial Public Class FormSS
                             oX = CInt(Int(iX * oY / iY))
                         End If
                         OutR = New Rectangle(5, 5, oX, oY)
-                        .DrawImage(_SrcBMP, OutR, New Rectangle(0, 0, iX, iY), System.Drawing.GraphicsUnit.Pixel)
+                        .DrawImage(_SrcBMP, OutR)
                     End If
                     ' e.Graphics belongs to the print controller, which disposes it after the page.
             End With
