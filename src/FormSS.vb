@@ -99,6 +99,8 @@ Partial Public Class FormSS
             ' call is skipped.
             Call _WriteIni()
             _MH.Dispose()
+            ' The tray icon is taken down here; under Mono one left for the finalizer hangs the exit.
+            _NI.Visible = False
         Catch ex As Exception
             Call _LogOut(ex)
         End Try
