@@ -271,6 +271,16 @@ Public Class JobTests
         Assert.Single(Directory.GetFiles(d))
     End Sub
 
+    ' 6. Digits in the stem join the number found in the folder
+    <Fact>
+    Public Sub J06d_StemDigitsJoinFoundNumber()
+        Dim d As String = _NewDir()
+        Call New Bitmap(4, 4).Save(Path.Combine(d, "Pic2005.jpg"))
+        _UseFolder(d)
+        Ui(Sub() _FormSS._TB_SavFile.Text = "Pic2")
+        Assert.Equal(2006D, Ui(Function() _FormSS._UD_Start.Value))
+    End Sub
+
     ' 7. Copy: the framed pixels, or the whole capture
     <Fact>
     Public Sub J07_CopyPutsFrameOrCaptureOnClipboard()
@@ -425,7 +435,6 @@ Public Class JobTests
                End With
                Call _ReadIni()
            End Sub)
-        File.WriteAllText("/tmp/dbg10.txt", saved & vbLf & Ui(ctl) & vbLf & File.ReadAllText(Path.Combine(Application.StartupPath, "TalveVex.txt")))
         Assert.Equal(saved, Ui(ctl))
         Assert.Equal(Color.Green.ToArgb, Ui(Function() _FormSS._PB.OzSelectedRectangleColor.ToArgb))
         Assert.Equal(New Rectangle(3, 4, 50, 60), Ui(Function() _FormSS._PB.OzSelectedRectangle))
@@ -437,6 +446,21 @@ Public Class JobTests
                _FormSS._UD_Qty.Value = 80
                _FormSS._UD_Width.Value = 1
            End Sub)
+    End Sub
+
+    ' 10. Stored list indices out of range and places for another number of displays are passed over
+    <Fact>
+    Public Sub J10b_SettingsOutOfRangeArePassedOver()
+        Dim prt As Integer = Ui(Function() _FormSS._CbBx_Prtr.SelectedIndex)
+        Dim locs As Point() = Ui(Function() _FmLoc.ToArray)
+        File.WriteAllText(Path.Combine(Application.StartupPath, "TalveVex.txt"), "Printer=99" & vbLf & "Locations=5,5" & vbLf & "Select Mode=DragMode" & vbLf)
+        Ui(Sub()
+               _FormSS._RB_Point.Checked = True
+               Call _ReadIni()
+           End Sub)
+        Assert.Equal(prt, Ui(Function() _FormSS._CbBx_Prtr.SelectedIndex))
+        Assert.Equal(locs, Ui(Function() _FmLoc.ToArray))
+        Assert.Equal(OzPB._EnumSelMode.SelRect, _SelMode)
     End Sub
 
     ' 11. Several displays: the pointer picks the display; the window reopens where it was left there
