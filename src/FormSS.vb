@@ -706,6 +706,7 @@ Partial Public Class FormSS
         Dim hSrcDC As IntPtr
         Dim hDstDC As IntPtr
         Dim R As RECT
+        Dim SrcPt As Point
         Dim bmp As Bitmap
         Dim g As Graphics
         Try
@@ -727,13 +728,13 @@ Partial Public Class FormSS
                 ' The window DC starts at the window's corner, the screen DC at the screen's.
                 If _SrcAct Then
                     hSrcDC = GetWindowDC(hWnd)
-                    hDstDC = g.GetHdc()
-                    BitBlt(hDstDC, 0, 0, _ActRect.Width, _ActRect.Height, hSrcDC, 0, 0, SRCCOPY Or CAPTUREBLT)
+                    SrcPt = Point.Empty
                 Else
                     hSrcDC = GetDC(IntPtr.Zero)
-                    hDstDC = g.GetHdc()
-                    BitBlt(hDstDC, 0, 0, _ActRect.Width, _ActRect.Height, hSrcDC, _ActRect.X, _ActRect.Y, SRCCOPY Or CAPTUREBLT)
+                    SrcPt = _ActRect.Location
                 End If
+                hDstDC = g.GetHdc()
+                BitBlt(hDstDC, 0, 0, _ActRect.Width, _ActRect.Height, hSrcDC, SrcPt.X, SrcPt.Y, SRCCOPY Or CAPTUREBLT)
                 g.ReleaseHdc(hDstDC)
                 ReleaseDC(hWnd, hSrcDC)
                 'マウスポインタを描く

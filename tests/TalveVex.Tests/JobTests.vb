@@ -42,14 +42,6 @@ Public Class JobTests
            End Sub)
     End Sub
 
-    Private Shared Function _SrcW() As Integer
-        Return _FormSS._PB.OzSrcBitmap.Width
-    End Function
-
-    Private Shared Function _SrcH() As Integer
-        Return _FormSS._PB.OzSrcBitmap.Height
-    End Function
-
     Private Shared Function _NewDir() As String
         Dim d As String = _Dir & Guid.NewGuid.ToString("N").Substring(0, 6) & "2"
         Directory.CreateDirectory(d)
@@ -161,7 +153,7 @@ Public Class JobTests
         ' A 120x90 drag round the middle of the picture, which is fitted and centred
         Dim a As Point = Ui(Function() _FormSS._PB.PointToScreen(New Point(_FormSS._PB.ClientSize.Width \ 2 - 60, _FormSS._PB.ClientSize.Height \ 2 - 45)))
         Dim b As Point = a + New Size(120, 90)
-        Dim scale As Single = Ui(Function() CSng(Math.Min(_FormSS._PB.ClientSize.Width / _SrcW(), _FormSS._PB.ClientSize.Height / _SrcH())))
+        Dim scale As Single = Ui(Function() CSng(Math.Min(_FormSS._PB.ClientSize.Width / _FormSS._PB.OzSrcBitmap.Width, _FormSS._PB.ClientSize.Height / _FormSS._PB.OzSrcBitmap.Height)))
         Xdo(String.Format("mousemove {0} {1} mousedown 1", a.X, a.Y))
         Xdo(String.Format("mousemove {0} {1}", a.X + 50, a.Y + 50))
         Xdo(String.Format("mousemove {0} {1} mouseup 1", b.X, b.Y))
