@@ -17,8 +17,9 @@ if [ -z "$DISPLAY" ]; then
   fi
   sleep 3
 fi
-lpstat -r >/dev/null 2>&1 || cupsd
-for i in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
+# lpstat -r answers 0 also when no scheduler runs
+lpstat -r 2>/dev/null | grep -q 'is running' || cupsd
+for i in $(seq 20); do lpstat -r 2>/dev/null | grep -q 'is running' && break; sleep 0.5; done
 lpstat -p PDF >/dev/null 2>&1 || { lpadmin -p PDF -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd -E; lpoptions -d PDF >/dev/null; }
 # The program writes its paths with backslashes
 export MONO_IOMAP=all
