@@ -2,7 +2,7 @@
 # ./run.sh test : builds everything and runs all tests, on two side-by-side displays (Xorg's dummy
 #                 driver, tests/two-displays.conf) unless a DISPLAY is set.
 # ./run.sh      : starts TalveVex with Mono after that build; without a DISPLAY, on Xvfb with a
-#                 system tray (trayer).
+#                 system tray (trayer), or on those that an earlier start left running.
 # Both make sure a CUPS server with a PDF printer queue runs (printed pages land in ~/PDF).
 cd "$(dirname "$0")"
 if [ -z "$DISPLAY" ]; then
@@ -11,9 +11,11 @@ if [ -z "$DISPLAY" ]; then
     Xorg :96 -config "$PWD/tests/two-displays.conf" -noreset -nolisten tcp -logfile /tmp/x96.log >/dev/null 2>&1 &
   else
     export DISPLAY=:99
-    Xvfb :99 -screen 0 1280x800x24 -nolisten tcp >/dev/null 2>&1 &
-    sleep 2
-    trayer --edge top --align right --widthtype pixel --width 100 --height 24 >/dev/null 2>&1 &
+    if ! xdotool search --classname trayer >/dev/null 2>&1; then
+      Xvfb :99 -screen 0 1280x800x24 -nolisten tcp >/dev/null 2>&1 &
+      sleep 2
+      trayer --edge top --align right --widthtype pixel --width 100 --height 24 >/dev/null 2>&1 &
+    fi
   fi
   sleep 3
 fi
