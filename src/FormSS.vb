@@ -480,9 +480,7 @@ Partial Public Class FormSS
         End Try
     End Sub
     'CMS表示
-    Private Sub _MI_Show_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _MI_Show.Click, _MI_Act.Click
-        ' This handler also handles _MI_Act.Click. Choosing the active-window item therefore shows
-        ' the form as well as toggling _SrcAct in _MI_Act_Click.
+    Private Sub _MI_Show_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles _MI_Show.Click
         Try
             Call _GetScreen()
             If _IsMultDisp Then Me.Location = _FmLoc(_CurDispPos)
@@ -772,10 +770,10 @@ Partial Public Class FormSS
             s1 = _SaveDir & "\" & _TB_SavFile.Text & "*." & _OutType
             s1 = Dir(s1)
             Do Until s1 = ""
-                ' Every non-digit is removed, so digits in the stem join the number. With stem
-                ' "Scrn2", the file "Scrn2005.jpg" reads as 2005. A digit run beyond Integer range
-                ' makes CInt throw, and the catch ends the scan.
-                s2 = Regex.Replace(System.IO.Path.GetFileNameWithoutExtension(s1), "[^0-9]", "")
+                ' The stem is cut off and every non-digit removed. With stem "Scrn2", the file
+                ' "Scrn2005.jpg" reads as 5. A digit run beyond Integer range makes CInt throw, and
+                ' the catch ends the scan.
+                s2 = Regex.Replace(System.IO.Path.GetFileNameWithoutExtension(s1).Substring(_TB_SavFile.Text.Length), "[^0-9]", "")
                 ' Only the highest number found is kept. Gaps in the sequence are not reused.
                 If IsNumeric(s2) AndAlso CInt(s2) > _LastNum Then _LastNum = CInt(s2)
                 s1 = Dir()
@@ -865,6 +863,7 @@ Partial Public Class FormSS
                     Case "png" : bmp.Save(PathName, System.Drawing.Imaging.ImageFormat.Png)
                     Case "bmp" : bmp.Save(PathName, System.Drawing.Imaging.ImageFormat.Bmp)
                 End Select
+                bmp.Dispose()
             Else
                 Select Case _OutType.ToLower
                     Case "jpg"

@@ -263,14 +263,14 @@ Public Class JobTests
         Assert.Single(Directory.GetFiles(d))
     End Sub
 
-    ' 6. Digits in the stem join the number found in the folder
+    ' 6. Digits in the stem stay out of the number found in the folder
     <Fact>
-    Public Sub J06d_StemDigitsJoinFoundNumber()
+    Public Sub J06d_StemDigitsStayOutOfFoundNumber()
         Dim d As String = _NewDir()
         Call New Bitmap(4, 4).Save(Path.Combine(d, "Pic2005.jpg"))
         _UseFolder(d)
         Ui(Sub() _FormSS._TB_SavFile.Text = "Pic2")
-        Assert.Equal(2006D, Ui(Function() _FormSS._UD_Start.Value))
+        Assert.Equal(6D, Ui(Function() _FormSS._UD_Start.Value))
     End Sub
 
     ' 7. Copy: the framed pixels, or the whole capture
