@@ -631,8 +631,8 @@ Partial Public Class FormSS
     'キーアップ（64->SS 44->print)
     Private Sub _MH_KeyUp(ByVal sender As System.Object, ByVal e As OzKMHook.MyHookEventArgs) Handles _MH.KeyUp
         Try
-            ' Virtual-key code 44 is Print Screen. Events before _Inzd is set are ignored.
-            If _Inzd AndAlso e.vkCode = 44 Then
+            ' Only Print Screen counts. Events before _Inzd is set are ignored.
+            If _Inzd AndAlso e.vkCode = Keys.PrintScreen Then
             Else
                 Exit Sub
             End If
@@ -1004,8 +1004,8 @@ Partial Public Class FormSS
                     ' The printable size is measured in millimetres. Ten is subtracted so the 5 mm
                     ' offset of OutR leaves a 5 mm margin on both sides. For example, 210 x 297
                     ' gives oX 200 and oY 287.
-                    oX = Module1.GetDeviceCaps(hdc, 4) - 10 'HORZSIZE
-                    oY = Module1.GetDeviceCaps(hdc, 6) - 10 'VERTSIZE
+                    oX = Module1.GetDeviceCaps(hdc, HORZSIZE) - 10
+                    oY = Module1.GetDeviceCaps(hdc, VERTSIZE) - 10
 
                     ' The HDC must be released before DrawImage. GDI+ refuses to draw on a
                     ' Graphics while its device context is held.
