@@ -916,7 +916,7 @@ Partial Public Class FormSS
     ''' Matches the MIME type exactly, including case. Returns Nothing when no installed encoder has
     ''' that type or when enumeration fails.
     ''' </summary>
-    Private Function GetEncoderInfo(ByVal mineType As String) As System.Drawing.Imaging.ImageCodecInfo
+    Private Function GetEncoderInfo(ByVal mimeType As String) As System.Drawing.Imaging.ImageCodecInfo
         Try
             '//// JPEGのエンコード情報を取得（JPEG圧縮率に使用） ////
             'イメージのエンコーダに関する情報すべてを取得 
@@ -926,7 +926,7 @@ Partial Public Class FormSS
             'GetEncoders()で取得した情報から 
             For j = 0 To encoders.Length - 1
                 '"image/jpeg"と等しいMimeTypeを見つけて返す 
-                If encoders(j).MimeType = mineType Then Return encoders(j)
+                If encoders(j).MimeType = mimeType Then Return encoders(j)
             Next
         Catch ex As Exception
             Call _LogOut(ex)
