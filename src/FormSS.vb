@@ -16,8 +16,6 @@ Partial Public Class FormSS
     Private _ActRect As Rectangle
     Private _PrvRect As Rectangle
     Private _SrcBMP As Bitmap
-    Private _PSz As System.Drawing.Printing.PaperSize
-    Private _PSc As System.Drawing.Printing.PaperSource
     Private WithEvents _MH As New OzKMHook.MyKeyMouseHook
 
     Public Sub New()
@@ -362,16 +360,14 @@ Partial Public Class FormSS
             _CbBx_Paper.Items.Clear()
             Dim ps As System.Drawing.Printing.PaperSize
             For Each ps In _PD.PrinterSettings.PaperSizes
-                _PSz = ps
-                _CbBx_Paper.Items.Add(_PSz)
+                _CbBx_Paper.Items.Add(ps)
             Next
             Call _SetPpr("A4")
             'トレイ選択
             _CbBx_Tray.Items.Clear()
             Dim ph As System.Drawing.Printing.PaperSource
             For Each ph In _PD.PrinterSettings.PaperSources
-                _PSc = ph
-                _CbBx_Tray.Items.Add(_PSc)
+                _CbBx_Tray.Items.Add(ph)
             Next
             ' With one source it is selected. With more, the second entry becomes the default.
             ' With none, setting index 1 throws and the catch logs it.
@@ -766,7 +762,6 @@ Partial Public Class FormSS
             ' nothing is scanned until Tag is filled. _LastNum then stays 0.
             If _TB_SavFile.Text = "" OrElse _TB_SavFile.Tag.ToString = "" OrElse _UD_Start.Value = 0 OrElse _UD_Len.Value = 0 Then Exit Sub
             '----ﾌｧｲﾙ名取得
-            s1 = _TB_SavFile.Tag.ToString & "\" & _TB_SavFile.Text
             s1 = _SaveDir & "\" & _TB_SavFile.Text & "*." & _OutType
             s1 = Dir(s1)
             Do Until s1 = ""
